@@ -12,6 +12,167 @@ Namespace WsCheques
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.9032.0"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Web.Services.WebServiceBindingAttribute(Name:="WsChequesSoap", [Namespace]:="http://tempuri.org/")>  _
+    Partial Public Class WsCheques
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetTicket", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetTicket(ByVal usuarioId As String, ByVal proyectoId As Integer) As IDTicket
+            Dim results() As Object = Me.Invoke("GetTicket", New Object() {usuarioId, proyectoId})
+            Return CType(results(0),IDTicket)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetSucursales", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetSucursales(ByVal ticket As IDTicket, ByVal proyectoId As Integer) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("GetSucursales", New Object() {ticket, proyectoId})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetInfoSucursal", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetInfoSucursal(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal plazaSucursal As String) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("GetInfoSucursal", New Object() {ticket, proyectoId, plazaSucursal})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetMonedas", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetMonedas(ByVal ticket As IDTicket, ByVal proyectoId As Integer) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("GetMonedas", New Object() {ticket, proyectoId})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/FindMoneda", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function FindMoneda(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal monedaId As Integer) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("FindMoneda", New Object() {ticket, proyectoId, monedaId})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/getTipoDocDesc", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function getTipoDocDesc(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal tipoDoc As Integer) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("getTipoDocDesc", New Object() {ticket, proyectoId, tipoDoc})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetKeysPlazaSucursal", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetKeysPlazaSucursal(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal plazaSucursal As String) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("GetKeysPlazaSucursal", New Object() {ticket, proyectoId, plazaSucursal})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetDocSucGenRem", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetDocSucGenRem(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal tarea As Integer, ByVal plazaSucursalId As Integer, ByVal monedaId As Integer, ByVal fechaDesde As Date, ByVal fechaHasta As Date, ByVal loteId As Integer, ByVal estadoLote As Integer, ByVal sistemaId As Integer, ByVal destinoId As Integer) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("GetDocSucGenRem", New Object() {ticket, proyectoId, tarea, plazaSucursalId, monedaId, fechaDesde, fechaHasta, loteId, estadoLote, sistemaId, destinoId})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/Get_RemesasXStatus", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function Get_RemesasXStatus(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal tarea As Integer, ByVal plazaSucursalId As Integer, ByVal monedaId As Integer, ByVal fechaDesde As Date, ByVal fechaHasta As Date, ByVal loteId As Integer, ByVal estadoLote As Integer, ByVal sistemaId As Integer, ByVal status As Integer, ByVal destinoId As Integer) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("Get_RemesasXStatus", New Object() {ticket, proyectoId, tarea, plazaSucursalId, monedaId, fechaDesde, fechaHasta, loteId, estadoLote, sistemaId, status, destinoId})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/RutaImagenRemesaURLCheck21", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function RutaImagenRemesaURLCheck21(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal rutaBase As String, ByVal rutaImagen As String, ByVal fechaProceso As String) As String
+            Dim results() As Object = Me.Invoke("RutaImagenRemesaURLCheck21", New Object() {ticket, proyectoId, rutaBase, rutaImagen, fechaProceso})
+            Return CType(results(0),String)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/ContestaImagenRemesaURLCheck21", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function ContestaImagenRemesaURLCheck21(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal rutaImagen As String) As <System.Xml.Serialization.XmlElementAttribute(DataType:="base64Binary")> Byte()
+            Dim results() As Object = Me.Invoke("ContestaImagenRemesaURLCheck21", New Object() {ticket, proyectoId, rutaImagen})
+            Return CType(results(0),Byte())
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/UpdateDestinoRemesas", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function UpdateDestinoRemesas(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal documentoId As Integer, ByVal destinoId As Integer) As Boolean
+            Dim results() As Object = Me.Invoke("UpdateDestinoRemesas", New Object() {ticket, proyectoId, documentoId, destinoId})
+            Return CType(results(0),Boolean)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/DeleteDataImagesRemesas", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function DeleteDataImagesRemesas(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal documentoId As Integer) As Boolean
+            Dim results() As Object = Me.Invoke("DeleteDataImagesRemesas", New Object() {ticket, proyectoId, documentoId})
+            Return CType(results(0),Boolean)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/InsArchivosC21", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function InsArchivosC21(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal nombre As String, ByVal bancoId As Integer, ByVal tamano As Integer) As Long
+            Dim results() As Object = Me.Invoke("InsArchivosC21", New Object() {ticket, proyectoId, nombre, bancoId, tamano})
+            Return CType(results(0),Long)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/InsArchTranC21_Detalle", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function InsArchTranC21_Detalle(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal regId As Long, ByVal secuencia As String, ByVal cashLetterId As Integer, ByVal bundleId As Integer, ByVal itemId As Integer, ByVal importe As Decimal) As Long
+            Dim results() As Object = Me.Invoke("InsArchTranC21_Detalle", New Object() {ticket, proyectoId, regId, secuencia, cashLetterId, bundleId, itemId, importe})
+            Return CType(results(0),Long)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/ModificaEstadoXLotePadreRemesa", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function ModificaEstadoXLotePadreRemesa(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal loteId As Integer, ByVal estadoLote As Integer) As Integer
+            Dim results() As Object = Me.Invoke("ModificaEstadoXLotePadreRemesa", New Object() {ticket, proyectoId, loteId, estadoLote})
+            Return CType(results(0),Integer)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/Update_RemesasStatus", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function Update_RemesasStatus(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal nombreArchivo As String) As Boolean
+            Dim results() As Object = Me.Invoke("Update_RemesasStatus", New Object() {ticket, proyectoId, nombreArchivo})
+            Return CType(results(0),Boolean)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GuardaLogConnectDirect", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GuardaLogConnectDirect(ByVal ticket As IDTicket, ByVal proyectoId As Integer, ByVal nombreArchivo As String, ByVal estadoTransmision As String, ByVal bancoDestino As String, ByVal fechaInicio As Date, ByVal fechaFin As Date, ByVal tipoLote As Integer) As Long
+            Dim results() As Object = Me.Invoke("GuardaLogConnectDirect", New Object() {ticket, proyectoId, nombreArchivo, estadoTransmision, bancoDestino, fechaInicio, fechaFin, tipoLote})
+            Return CType(results(0),Long)
+        End Function
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://tempuri.org/")>  _
+    Partial Public Class IDTicket
+        
+        Private usuarioIdField As String
+        
+        Private proyectoIdField As Integer
+        
+        Private tokenField As String
+        
+        Public Property UsuarioId() As String
+            Get
+                Return Me.usuarioIdField
+            End Get
+            Set
+                Me.usuarioIdField = value
+            End Set
+        End Property
+        
+        Public Property ProyectoId() As Integer
+            Get
+                Return Me.proyectoIdField
+            End Get
+            Set
+                Me.proyectoIdField = value
+            End Set
+        End Property
+        
+        Public Property Token() As String
+            Get
+                Return Me.tokenField
+            End Get
+            Set
+                Me.tokenField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.9032.0"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
     Partial Public Class InsColaTrabajoCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
