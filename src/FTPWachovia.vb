@@ -6,9 +6,10 @@ Imports System.IO
 Imports System.Net
 
 ''' <summary>
-''' Backs up each payload in PathFiles with its control file into a per-second BackUp_ folder, then
-''' records the transmission and remittance status through the service. The FTP helpers read the
-''' Ftp* properties, which must be set before they are called.
+''' Checks the FTP server, backs up each payload in PathFiles with its control file into a
+''' per-second BackUp_ folder, uploads both, then records the transmission and remittance status
+''' through the service. The FTP helpers read the Ftp* properties, which must be set before they are
+''' called.
 ''' </summary>
 Public Class FTPWachovia
 
@@ -131,6 +132,8 @@ Public Class FTPWachovia
             MessageBox.Show("La ruta " & diFiles.ToString & " no se puede localizar.", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
+        ' A server that does not answer or refuses the login shows its error, and nothing is sent.
+        If Not CheckFtp() Then Exit Sub
         For Each fi As FileInfo In aryFi
             InicioT = Date.Now
             Dim PathBkp As String = ""
@@ -158,10 +161,12 @@ Public Class FTPWachovia
             Dim NomICL As String = fi.Name
             Dim NombreArchivoCtrl As String = Mid(fi.Name, 1, Len(fi.Name) - 8) & ".CTRL"
 
-            FinT = Date.Now
-            ' The log and status update run only after both copies have succeeded.
-            InsertaLogTransmisionCD(fi.Name, "Completada", "WELLS FARGO", InicioT, FinT, _tipoLote)
-            UpdateRemesasStatus(fi.Name)
+            ' The log and status update run only after both copies and both uploads have succeeded.
+            If UploadFile(fi.FullName) AndAlso UploadFile(Path.Combine(fi.DirectoryName, NombreArchivoCtrl)) Then
+                FinT = Date.Now
+                InsertaLogTransmisionCD(fi.Name, "Completada", "WELLS FARGO", InicioT, FinT, _tipoLote)
+                UpdateRemesasStatus(fi.Name)
+            End If
         Next
         MessageBox.Show("Transmisión completada, para la impresión del Reporte ingrese al Log de Transmisiones", "Información", MessageBoxButtons.OK)
     End Sub

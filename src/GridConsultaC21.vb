@@ -751,6 +751,16 @@ Public Class GridConsultaC21
             frmTransmite.Show()
             frmTransmite.Close()
             MessageBox.Show("Transmisión completada, para la impresión del Reporte ingrese al Log de Transmisiones", "Información", MessageBoxButtons.OK)
+        ElseIf destinoc21.SelectedIndex = 2 Then
+            Dim frmFtp As New FTPWachovia(proxy, ticket, ProyectoId)
+            frmFtp.PathFiles = cPathW & IIf(Mid(Trim(cPathW), Len(Trim(cPathW)), 1) = "\", "", "\") & "WELLSFARGO" & Format(Fecha_p, "yyyyMMdd")
+            frmFtp.TipoLoteW = inttare
+            frmFtp.FtpServerIP = ftpW
+            frmFtp.FtpPort = PuertoW
+            frmFtp.FtpUserId = ftpUsr
+            frmFtp.FtpPassword = ftpPass
+            frmFtp.Show()
+            frmFtp.Close()
         End If
 
         Try

@@ -82,6 +82,21 @@ Public Class Escenario
         Return combo.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
     End Function
 
+    ''' <summary>
+    ''' Makes a cell of the grid the current one, as a click on it does.
+    ''' </summary>
+    Public Sub Selecciona(ByVal fila As Integer, Optional ByVal columna As Integer = 2)
+        Grid.CurrentCell = New DataGridCell(fila, columna)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' The stand-in's stored image of a document: its front (A) or back (R).
+    ''' </summary>
+    Public Shared Function Tiff(ByVal lote As Integer, ByVal documento As Integer, ByVal lado As String) As String
+        Return Path.Combine(Raiz, "stubs/WsCheques/Imagenes/Remesa", lote.ToString("0000000000"), documento.ToString("D20") & lado & ".tif")
+    End Function
+
     Public Sub Pulsa(ByVal boton As String)
         Busca(Of Button)(boton).PerformClick()
         Application.DoEvents()

@@ -20,6 +20,17 @@ Namespace KnowDotNet.KDNGrid
             Me.NullValue = nullValue
         End Sub
 
+        Protected Overrides Function GetColumnValueAtRow(ByVal source As CurrencyManager, ByVal rowNum As Integer) As Object
+            Dim value As Object = PropertyDescriptor.GetValue(source.List(rowNum))
+            If TrueValue.Equals(value) Then Return True
+            If FalseValue.Equals(value) Then Return False
+            Return value
+        End Function
+
+        Protected Overrides Sub SetColumnValueAtRow(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal value As Object)
+            PropertyDescriptor.SetValue(source.List(rowNum), If(True.Equals(value), TrueValue, If(False.Equals(value), FalseValue, value)))
+        End Sub
+
     End Class
 
 End Namespace

@@ -33,6 +33,7 @@ Namespace KnowDotNet.KDNGrid
         Protected Overrides Function Commit(ByVal dataSource As CurrencyManager, ByVal rowNum As Integer) As Boolean
             If cgCombo.Visible Then
                 cgCombo.Visible = False
+                TextBox.Text = cgCombo.Text
                 If cgCombo.Text <> CStr(GetColumnValueAtRow(dataSource, rowNum)) Then
                     SetColumnValueAtRow(dataSource, rowNum, cgCombo.Text)
                 End If
