@@ -52,7 +52,7 @@ Public Class GCheck21
     Private Sub Genera(ByVal ruta As String, ByVal prefijo As String, ByVal extControl As String, ByVal bancoId As Integer, ByVal banco() As String, ByVal ds As DataSet, ByRef dsResumen As DataSet, ByRef dsDetalle As DataSet)
         Dim ahora As Date = Date.Now
         Dim fecha As String = ahora.ToString("yyyyMMdd")
-        Dim carpeta As String = ruta & IIf(Mid(Trim(ruta), Len(Trim(ruta)), 1) = "\", "", "\") & prefijo & fecha & "\"
+        Dim carpeta As String = Path.Combine(ruta, prefijo & fecha)
         Directory.CreateDirectory(carpeta)
         Dim nombre As String = prefijo & ahora.ToString("yyyyMMddHHmmssfff")
 
@@ -75,7 +75,7 @@ Public Class GCheck21
 
         Dim registros, items, bundles, itemsBundle, imagenesBundle As Integer
         Dim importe, importeBundle As Long
-        Using fs As New FileStream(carpeta & nombre & ".payload", FileMode.CreateNew)
+        Using fs As New FileStream(Path.Combine(carpeta, nombre & ".payload"), FileMode.CreateNew)
             Escribe(fs, "0103P" & banco(0) & banco(1) & fecha & ahora.ToString("HHmm") & "N" & Texto(banco(2), 18) & Texto(banco(3), 18) & "AUS", Nothing) : registros += 1
             Escribe(fs, "1001" & banco(0) & banco(1) & fecha & fecha & ahora.ToString("HHmm") & "IG" & ahora.ToString("HHmmss00") & Space(14) & Space(10), Nothing) : registros += 1
             For Each fila As DataRow In ds.Tables("DATOS").Rows
@@ -105,7 +105,7 @@ Public Class GCheck21
             Escribe(fs, "99" & Numero(1, 6) & Numero(registros, 8) & Numero(items, 8) & Numero(importe, 16), Nothing)
             resumen.Rows.Add(1, carpeta, nombre & ".payload", bancoId, CInt(fs.Length))
         End Using
-        File.WriteAllText(carpeta & nombre & extControl, nombre & ".payload," & items & "," & importe & "," & fecha & ahora.ToString("HHmm") & vbCrLf)
+        File.WriteAllText(Path.Combine(carpeta, nombre & extControl), nombre & ".payload," & items & "," & importe & "," & fecha & ahora.ToString("HHmm") & vbCrLf)
     End Sub
 
     ''' <summary>

@@ -364,6 +364,8 @@ Public Class GridConsultaC21
         txtTotalDocs.Text = "0"
         txtImporteTotal.Text = "0"
         SaveOriginalBitmap()
+        ' Mono's DataGrid cannot lose the focus while it has no data source.
+        DgridCW.DataSource = dtb
         Button4.Enabled = False
         destino.Enabled = False
         Button2.Enabled = False

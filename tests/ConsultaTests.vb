@@ -8,6 +8,8 @@ Public Class ConsultaTests
         Using e As New Escenario()
             Assert.Equal(New String() {"TODAS", "010001 - CENTRO", "020015 - MINERVA"}, Escenario.Lista(e.Busca(Of ComboBox)("sucursales")))
             Assert.Equal("TODAS", e.Busca(Of ComboBox)("sucursales").Text)
+            Assert.True(e.Grid.Focus())
+            Assert.True(e.Busca(Of ComboBox)("Filtro").Focus())
         End Using
     End Sub
 

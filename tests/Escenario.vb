@@ -25,7 +25,7 @@ Public Class Escenario
     Private WithEvents _reloj As New Timer With {.Interval = 50}
 
     Public Sub New(Optional ByVal ftp As Boolean = False, Optional ByVal claveFtp As String = "fargo")
-        Dim lector As String = File.ReadAllText(Path.Combine(Raiz, "examples/Lector.xml")).Replace("trabajo/", Trabajo)
+        Dim lector As String = File.ReadAllText(Path.Combine(Raiz, "examples/Lector.xml")).Replace("/tmp/AutorizaCheck21/", Trabajo)
         Dim puerto As Integer = PuertoLibre()
         Inicia("mono", Path.Combine(Raiz, "stubs/WsCheques/bin/WsChequesStub.exe") & " " & puerto, "WsCheques:")
         lector = lector.Replace("8087", puerto).Replace(">fargo<", ">" & claveFtp & "<")
