@@ -55,6 +55,10 @@ Public Class GCheck21
         Dim carpeta As String = Path.Combine(ruta, prefijo & fecha)
         Directory.CreateDirectory(carpeta)
         Dim nombre As String = prefijo & ahora.ToString("yyyyMMddHHmmssfff")
+        Dim llaves As New XmlDocument()
+        llaves.XmlResolver = Nothing
+        llaves.LoadXml(XmlKeys)
+        Dim modulo As String = llaves.SelectSingleNode("RSAKeyValue/Modulus").InnerText
 
         dsResumen = New DataSet()
         Dim resumen As DataTable = dsResumen.Tables.Add("RESUMEN")
@@ -76,49 +80,48 @@ Public Class GCheck21
         Dim registros, items, bundles, itemsBundle, imagenesBundle As Integer
         Dim importe, importeBundle As Long
         Using fs As New FileStream(Path.Combine(carpeta, nombre & ".payload"), FileMode.CreateNew)
-            Escribe(fs, "0103P" & banco(0) & banco(1) & fecha & ahora.ToString("HHmm") & "N" & Texto(banco(2), 18) & Texto(banco(3), 18) & "AUS", Nothing) : registros += 1
-            Escribe(fs, "1001" & banco(0) & banco(1) & fecha & fecha & ahora.ToString("HHmm") & "IG" & ahora.ToString("HHmmss00") & Space(14) & Space(10), Nothing) : registros += 1
+            Escribe(fs, "0103P" & banco(0) & banco(1) & fecha & ahora.ToString("HHmm") & "N" & Texto(banco(2), 18) & Texto(banco(3), 18) & "AUS") : registros += 1
+            Escribe(fs, "1001" & banco(0) & banco(1) & fecha & fecha & ahora.ToString("HHmm") & "IG" & ahora.ToString("HHmmss00") & Space(14) & Space(10)) : registros += 1
+            Dim cierraBundle As Action = Sub()
+                                             Escribe(fs, "70" & Numero(itemsBundle, 4) & Numero(importeBundle, 12) & Numero(importeBundle, 12) & Numero(imagenesBundle, 5))
+                                             registros += 1
+                                         End Sub
             For Each fila As DataRow In ds.Tables("DATOS").Rows
                 If bundles = 0 OrElse CStr(fila("SUCURSAL")) = "S" Then
-                    If bundles > 0 Then
-                        Escribe(fs, "70" & Numero(itemsBundle, 4) & Numero(importeBundle, 12) & Numero(importeBundle, 12) & Numero(imagenesBundle, 5), Nothing) : registros += 1
-                    End If
+                    If bundles > 0 Then cierraBundle()
                     bundles += 1 : itemsBundle = 0 : importeBundle = 0 : imagenesBundle = 0
-                    Escribe(fs, "2001" & banco(0) & banco(1) & fecha & fecha & Numero(bundles, 10) & Numero(bundles, 4) & "01" & banco(1), Nothing) : registros += 1
+                    Escribe(fs, "2001" & banco(0) & banco(1) & fecha & fecha & Numero(bundles, 10) & Numero(bundles, 4) & "01" & banco(1)) : registros += 1
                 End If
 
                 Dim centavos As Long = CLng(Math.Round(CDbl(fila("IMPORTE")) * 100))
                 Dim secuencia As String = CStr(fila("SECUENCIA"))
-                Escribe(fs, "25" & Derecha(fila("C1"), 15) & " " & Derecha(fila("C3"), 9) & Derecha(fila("C4"), 20) & Numero(centavos, 10) & Texto(secuencia, 15) & "G 1Y00", Nothing) : registros += 1
+                Escribe(fs, "25" & Derecha(fila("C1"), 15) & " " & Derecha(fila("C3"), 9) & Derecha(fila("C4"), 20) & Numero(centavos, 10) & Texto(secuencia, 15) & "G 1Y00") : registros += 1
                 For Each lado As String In New String() {"A", "R"}
-                    Dim datos() As Byte = Imagen(fila, lado)
-                    Escribe(fs, "501" & banco(1) & fecha & "0000" & Numero(datos.Length, 7) & IIf(lado = "A", "0", "1") & "000" & Space(2) & "00000" & Space(14) & "0", Nothing)
+                    Dim datos() As Byte = Imagen(fila, lado, modulo)
+                    Escribe(fs, "501" & banco(1) & fecha & "0000" & Numero(datos.Length, 7) & IIf(lado = "A", "0", "1") & "000" & Space(2) & "00000" & Space(14) & "0")
                     Escribe(fs, "52" & banco(1) & fecha & "01" & Texto(secuencia, 15) & Space(48) & "0" & "0000000000000000" & "0000" & "00000" & Numero(datos.Length, 7), datos)
                     registros += 2 : imagenesBundle += 1
                 Next
                 items += 1 : itemsBundle += 1 : importe += centavos : importeBundle += centavos
                 detalle.Rows.Add(1, fila("DOCUMENTOID"), secuencia, 1, bundles, items, centavos / 100)
             Next
-            Escribe(fs, "70" & Numero(itemsBundle, 4) & Numero(importeBundle, 12) & Numero(importeBundle, 12) & Numero(imagenesBundle, 5), Nothing)
-            Escribe(fs, "90" & Numero(bundles, 6) & Numero(items, 8) & Numero(importe, 14) & Numero(items * 2, 9) & Texto(banco(2), 18) & fecha, Nothing)
-            registros += 3
-            Escribe(fs, "99" & Numero(1, 6) & Numero(registros, 8) & Numero(items, 8) & Numero(importe, 16), Nothing)
+            cierraBundle()
+            Escribe(fs, "90" & Numero(bundles, 6) & Numero(items, 8) & Numero(importe, 14) & Numero(items * 2, 9) & Texto(banco(2), 18) & fecha)
+            registros += 2
+            Escribe(fs, "99" & Numero(1, 6) & Numero(registros, 8) & Numero(items, 8) & Numero(importe, 16))
             resumen.Rows.Add(1, carpeta, nombre & ".payload", bancoId, CInt(fs.Length))
         End Using
         File.WriteAllText(Path.Combine(carpeta, nombre & extControl), nombre & ".payload," & items & "," & importe & "," & fecha & ahora.ToString("HHmm") & vbCrLf)
     End Sub
 
     ''' <summary>
-    ''' The front (A) or back (R) of an item, as the control reads it for its viewer.
+    ''' The front (A) or back (R) of an item, as the control reads it for its viewer, decrypted with
+    ''' the Modulus of XmlKeys.
     ''' </summary>
-    Private Function Imagen(ByVal fila As DataRow, ByVal lado As String) As Byte()
+    Private Function Imagen(ByVal fila As DataRow, ByVal lado As String, ByVal modulo As String) As Byte()
         Dim ruta As String = "\Remesa\" & CStr(fila("LOTE")).PadLeft(10, "0"c) & "\" & String.Format("{0:D20}", fila("DOCUMENTOID")) & lado
         Dim direccion As String = _proxy.RutaImagenRemesaURLCheck21(WsTicket, ProyectoID, _rutaFileServ, ruta, CStr(fila("FECHAP")))
         Dim cifrada() As Byte = _proxy.ContestaImagenRemesaURLCheck21(WsTicket, ProyectoID, direccion)
-        Dim x As New XmlDocument()
-        x.XmlResolver = Nothing
-        x.LoadXml(XmlKeys)
-        Dim modulo As String = x.SelectSingleNode("RSAKeyValue/Modulus").InnerText
         Return New DigiPro.Criptografia.AES().Decrypt(cifrada, modulo.Substring(0, 32), modulo.Substring(0, 16), "")
     End Function
 
@@ -126,7 +129,7 @@ Public Class GCheck21
     ''' Writes the length prefix, the record padded to 80 characters, and the image data after a
     ''' type 52 record.
     ''' </summary>
-    Private Sub Escribe(ByVal fs As Stream, ByVal registro As String, ByVal imagen() As Byte)
+    Private Sub Escribe(ByVal fs As Stream, ByVal registro As String, Optional ByVal imagen() As Byte = Nothing)
         Dim datos() As Byte = _ebcdic.GetBytes(If(imagen Is Nothing, registro.PadRight(80), registro))
         Dim largo As Integer = datos.Length + If(imagen Is Nothing, 0, imagen.Length)
         fs.Write(New Byte() {CByte(largo >> 24 And 255), CByte(largo >> 16 And 255), CByte(largo >> 8 And 255), CByte(largo And 255)}, 0, 4)

@@ -22,7 +22,7 @@ Public Class ConsultaTests
             Assert.Equal("4,876.84", e.Busca(Of TextBox)("txtImporteTotal").Text)
             Assert.Equal("2,350.75", e.Filas.Rows(1)("IMPORTE"))
             Assert.Equal("010001", e.Filas.Rows(1)("PLAZA"))
-            Assert.Equal("00010010000000" & "2", e.Filas.Rows(1)("SECUENCIA"))
+            Assert.Equal("000100100000002", e.Filas.Rows(1)("SECUENCIA"))
             Assert.True(e.Busca(Of Button)("Button1").Enabled)
 
             e.Consulta("Por Transmitir")
