@@ -91,6 +91,16 @@ Public Class Escenario
     End Sub
 
     ''' <summary>
+    ''' A click of the mouse on a cell of the grid that is in view.
+    ''' </summary>
+    Public Sub Clic(ByVal fila As Integer, ByVal columna As Integer)
+        Dim celda As Rectangle = Grid.GetCellBounds(fila, columna)
+        Dim raton As New MouseEventArgs(MouseButtons.Left, 1, celda.X + celda.Width \ 2, celda.Y + celda.Height \ 2, 0)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, New Object() {raton})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
     ''' The stand-in's stored image of a document: its front (A) or back (R).
     ''' </summary>
     Public Shared Function Tiff(ByVal lote As Integer, ByVal documento As Integer, ByVal lado As String) As String

@@ -63,6 +63,29 @@ Public Class GeneracionTests
     End Sub
 
     ''' <summary>
+    ''' Boxes unticked with the mouse, as Mono's grid takes it (the first click makes the cell the
+    ''' current one, the next changes it), and left for another row keep their documents out: the
+    ''' first row, which the grid holds in an edit of its own, and the second, which is written at once.
+    ''' </summary>
+    <Fact>
+    Public Sub LosDocumentosDesmarcadosConElRatonQuedanFuera()
+        Using e As New Escenario()
+            e.Consulta("Por Generar")
+            For fila As Integer = 0 To 1
+                e.Selecciona(fila, 13)
+                e.Clic(fila, 13)
+            Next
+            e.Selecciona(2)
+            Assert.Equal(New String() {"N", "N", "Y", "Y"}, e.Columna("SEL"))
+            e.Busca(Of ComboBox)("destinoc21").SelectedIndex = 1
+            e.Pulsa("Button1")
+            Assert.Equal("La generación ha terminado con exito. Identificación de Symevex: 26009593", e.Mensajes.Last())
+            Assert.Contains("DETALLE: 2 | 1 | 000100200000002 |", e.Salida)
+            Assert.DoesNotContain("| 0001001000000", e.Salida)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The records in order, each a 4-byte length and then EBCDIC, with the image after type 52;
     ''' a new bundle for the second branch; the counts and amounts of the controls; the images as
     ''' the stand-in stores them.
