@@ -194,7 +194,7 @@ Public Class FTPWachovia
             response.Close()
             Return True
         Catch ex As System.Net.WebException
-            MessageBox.Show(CType(ex.Response, FtpWebResponse).StatusDescription, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(If(ex.Status = WebExceptionStatus.ProtocolError, CType(ex.Response, FtpWebResponse).StatusDescription, ex.Message), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function
@@ -224,28 +224,30 @@ Public Class FTPWachovia
             Dim cont As Integer
             Dim totalBytes As Long = 0
 
-            Dim fs As FileStream = fi.OpenRead()
-            Dim stm As Stream = ftpWebRequest.GetRequestStream
+            Using fs As FileStream = fi.OpenRead()
+                Using stm As Stream = ftpWebRequest.GetRequestStream
 
-            ' This first read is never added to totalBytes, so progress trails by one buffer until
-            ' the final empty read forces the full length. A 2500-byte file reports 41, 59, then
-            ' 100. An empty file skips the loop, so the division by its zero length never runs.
-            cont = fs.Read(buff, 0, buffLength)
+                    ' This first read is never added to totalBytes, so progress trails by one buffer until
+                    ' the final empty read forces the full length. A 2500-byte file reports 41, 59, then
+                    ' 100. An empty file skips the loop, so the division by its zero length never runs.
+                    cont = fs.Read(buff, 0, buffLength)
 
-            While cont <> 0
-                stm.Write(buff, 0, cont)
-                cont = fs.Read(buff, 0, buffLength)
-                totalBytes += cont
-                If (cont <= 0) Then totalBytes = fs.Length
-                pProgress = CLng(CType(totalBytes * 100, Double) / CType(fs.Length, Double))
-            End While
+                    While cont <> 0
+                        stm.Write(buff, 0, cont)
+                        cont = fs.Read(buff, 0, buffLength)
+                        totalBytes += cont
+                        If (cont <= 0) Then totalBytes = fs.Length
+                        pProgress = CLng(CType(totalBytes * 100, Double) / CType(fs.Length, Double))
+                    End While
 
-            ' Closing the request stream completes the upload.
-            stm.Close()
-            fs.Close()
+                    ' Closing the request stream completes the upload.
+                    stm.Close()
+                    fs.Close()
+                End Using
+            End Using
             Return True
         Catch ex As System.Net.WebException
-            MessageBox.Show(CType(ex.Response, FtpWebResponse).StatusDescription, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(If(ex.Status = WebExceptionStatus.ProtocolError, CType(ex.Response, FtpWebResponse).StatusDescription, ex.Message), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function

@@ -511,8 +511,9 @@ Public Class GridConsultaC21
 
                             Dim cont2 As Integer = 0
                             sumimp = sumimp / 100
-                            Dim dec As Integer = _bSumaImp.ToString.IndexOf(".")
-                            Dim dec1 As Integer = sumimp.ToString.IndexOf(".")
+                            'Una suma entera no lleva punto: con el punto añadido se compara completa
+                            Dim dec As Integer = (_bSumaImp.ToString & ".").IndexOf(".")
+                            Dim dec1 As Integer = (sumimp.ToString & ".").IndexOf(".")
                             Dim NumInt As Double = Mid((_bSumaImp.ToString), 1, (dec + 3))
                             Dim NumInt1 As Double = Mid(sumimp.ToString, 1, (dec1 + 3))
                             Dim numimp As Int64 = _bCounter - ContRows
@@ -523,10 +524,19 @@ Public Class GridConsultaC21
                                 Dim cont As Integer = 0
                                 Dim Rg As Long
                                 Dim Detall As Integer = 0
+                                Dim Registrados As Boolean = True
 
                                 For cont2 = 0 To dsResumen.Tables(0).Rows.Count - 1
 
                                     Rg = InsArchivosC21(dsResumen.Tables(0).Rows(cont2).Item(2), dsResumen.Tables(0).Rows(cont2).Item(3), dsResumen.Tables(0).Rows(cont2).Item(4))
+                                    If Rg = 0 Then
+                                        'Un archivo sin registro no debe transmitirse: se borra y sus documentos siguen por generar
+                                        Dim SinRegistro As String = cPath & IIf(UCase(Mid(Trim(cPath), Len(Trim(cPath)), 1)) = "\", "", "\") & "BOFA" & Format(Fecha_p, "yyyyMMdd") & "\" & Mid(dsResumen.Tables(0).Rows(cont2).Item(2), 1, Len(dsResumen.Tables(0).Rows(cont2).Item(2)) - 8)
+                                        System.IO.File.Delete(SinRegistro & ".payload")
+                                        System.IO.File.Delete(SinRegistro & ".c")
+                                        Registrados = False
+                                        Continue For
+                                    End If
 
                                     dsDetalle.Tables(0).DefaultView.RowFilter = ""
                                     dsDetalle.Tables(0).DefaultView.RowFilter = "REGID = " & dsResumen.Tables(0).Rows(cont2).Item(0)
@@ -539,7 +549,7 @@ Public Class GridConsultaC21
                                 Next
 
                                 vv.Close()
-                                MessageBox.Show("La generación ha terminado con exito. Identificación de Symevex: " & nDoc, "Información", MessageBoxButtons.OK)
+                                If Registrados Then MessageBox.Show("La generación ha terminado con exito. Identificación de Symevex: " & nDoc, "Información", MessageBoxButtons.OK)
                             Else
                                 Dim ruta As String = cPath & IIf(UCase(Mid(Trim(cPath), Len(Trim(cPath)), 1)) = "\", "", "\") & "BOFA" & Format(Fecha_p, "yyyyMMdd") & "\"
                                 Dim Pthava As String = ruta
@@ -659,8 +669,9 @@ Public Class GridConsultaC21
 
                             Dim cont2 As Integer = 0
                             sumimp = sumimp / 100
-                            Dim dec As Integer = _wSumaImp.ToString.IndexOf(".")
-                            Dim dec1 As Integer = sumimp.ToString.IndexOf(".")
+                            'Una suma entera no lleva punto: con el punto añadido se compara completa
+                            Dim dec As Integer = (_wSumaImp.ToString & ".").IndexOf(".")
+                            Dim dec1 As Integer = (sumimp.ToString & ".").IndexOf(".")
                             Dim NumInt As Double = Mid((_wSumaImp.ToString), 1, (dec + 3))
                             Dim NumInt1 As Double = Mid(sumimp.ToString, 1, (dec1 + 3))
                             Dim numimp As Int64 = _wCounter - ContRows
@@ -671,10 +682,19 @@ Public Class GridConsultaC21
                                 Dim cont As Integer = 0
                                 Dim Rg As Long
                                 Dim Detall As Integer = 0
+                                Dim Registrados As Boolean = True
 
                                 For cont2 = 0 To dsResumen.Tables(0).Rows.Count - 1
 
                                     Rg = InsArchivosC21(dsResumen.Tables(0).Rows(cont2).Item(2), dsResumen.Tables(0).Rows(cont2).Item(3), dsResumen.Tables(0).Rows(cont2).Item(4))
+                                    If Rg = 0 Then
+                                        'Un archivo sin registro no debe transmitirse: se borra y sus documentos siguen por generar
+                                        Dim SinRegistro As String = cPathW & IIf(UCase(Mid(Trim(cPathW), Len(Trim(cPathW)), 1)) = "\", "", "\") & "WELLSFARGO" & Format(Fecha_p, "yyyyMMdd") & "\" & Mid(dsResumen.Tables(0).Rows(cont2).Item(2), 1, Len(dsResumen.Tables(0).Rows(cont2).Item(2)) - 8)
+                                        System.IO.File.Delete(SinRegistro & ".payload")
+                                        System.IO.File.Delete(SinRegistro & ".CTRL")
+                                        Registrados = False
+                                        Continue For
+                                    End If
 
                                     dsDetalle.Tables(0).DefaultView.RowFilter = ""
                                     dsDetalle.Tables(0).DefaultView.RowFilter = "REGID = " & dsResumen.Tables(0).Rows(cont2).Item(0)
@@ -687,7 +707,7 @@ Public Class GridConsultaC21
                                 Next
 
                                 vv.Close()
-                                MessageBox.Show("La generación ha terminado con exito. ECE Institution Routing Number: " & nDoc, "Información", MessageBoxButtons.OK)
+                                If Registrados Then MessageBox.Show("La generación ha terminado con exito. ECE Institution Routing Number: " & nDoc, "Información", MessageBoxButtons.OK)
 
                             Else
                                 MsgBox("Las cifras no coinciden, genere nuevamente los archivos")
@@ -942,7 +962,7 @@ Public Class GridConsultaC21
         Try
             InsArchivosC21 = proxy.InsArchivosC21(ticket, ProyectoId, nombre, bancoid, tamano)
         Catch ex As Exception
-
+            MessageBox.Show("Error al registrar el archivo " & nombre & ": " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -1134,11 +1154,14 @@ Public Class GridConsultaC21
                 End If
 
                 Dim fs As New FileStream(Imgpath & Imgfullname, FileMode.CreateNew, FileAccess.Write)
-                Dim bw As BinaryWriter = New BinaryWriter(fs, System.Text.Encoding.UTF8)
-                bw.Write(by)
-                bw.Flush()
-                bw.Close()
-                fs.Close()
+                Try
+                    Dim bw As BinaryWriter = New BinaryWriter(fs, System.Text.Encoding.UTF8)
+                    bw.Write(by)
+                    bw.Flush()
+                    bw.Close()
+                Finally
+                    fs.Close()
+                End Try
                 fs = Nothing
 
                 If InStr(Imgfullname, "A", CompareMethod.Text) > 0 Then
@@ -1195,6 +1218,8 @@ Public Class GridConsultaC21
 
         Catch ex As Exception
             MessageBox.Show("Error al generar el reporte", "Error", MessageBoxButtons.OK)
+        Finally
+            sw.Close()
         End Try
 
     End Sub
@@ -1214,55 +1239,58 @@ Public Class GridConsultaC21
         strPath = (strPath & IIf(Mid(Trim(strPath), Len(Trim(strPath)), 1) = "\", "", "\"))
         For indice = 0 To dsResumen.Tables(0).Rows.Count - 1
             Fs = File.OpenRead(strPath & dsResumen.Tables(0).Rows(indice).Item(2))
-            While Fs.Read(byt, 0, byt.Length) > 0
-                If bolNewLine = True Then
-                    If intSigByte = 0 Then
-                        byt = New Byte((80) - 1) {}
+            Try
+                While Fs.Read(byt, 0, byt.Length) > 0
+                    If bolNewLine = True Then
+                        If intSigByte = 0 Then
+                            byt = New Byte((80) - 1) {}
+                        Else
+                            byt = New Byte((intSigByte + 1) - 1) {}
+                        End If
+                        bolNewLine = False
                     Else
-                        byt = New Byte((intSigByte + 1) - 1) {}
-                    End If
-                    bolNewLine = False
-                Else
-                    If bolAddDC = False Then
-                        bDato = System.Text.Encoding.Convert(encEbcDic, encUTF8, byt)
-                    Else
-                        bDato = byt
-                    End If
-                    strRec = Mid(encUTF8.GetString(bDato).ToString, 1, 2)
-                    Select Case Trim(strRec)
-                        Case "01", "10", "20", "25", "70", "90", "99"
-                            byt = New Byte(3) {}
-                            bolNewLine = True
-                            bolAddDC = False
-                            Dim strDat As String = ""
-                            If (Trim(strRec) = "10") And strCliID = "" Then
-                                strDat = encUTF8.GetString(bDato).ToString
-                                strCliID = IIf(Trim(Mid((strDat), 14, 9)) = "", 0, CLng(Trim(Mid((strDat), 14, 9))))
-                            End If
+                        If bolAddDC = False Then
+                            bDato = System.Text.Encoding.Convert(encEbcDic, encUTF8, byt)
+                        Else
+                            bDato = byt
+                        End If
+                        strRec = Mid(encUTF8.GetString(bDato).ToString, 1, 2)
+                        Select Case Trim(strRec)
+                            Case "01", "10", "20", "25", "70", "90", "99"
+                                byt = New Byte(3) {}
+                                bolNewLine = True
+                                bolAddDC = False
+                                Dim strDat As String = ""
+                                If (Trim(strRec) = "10") And strCliID = "" Then
+                                    strDat = encUTF8.GetString(bDato).ToString
+                                    strCliID = IIf(Trim(Mid((strDat), 14, 9)) = "", 0, CLng(Trim(Mid((strDat), 14, 9))))
+                                End If
 
-                            If Trim(strRec) = "99" Then '2do ciclo
-                                strDat = encUTF8.GetString(bDato).ToString
-                                lngNoDocs += IIf(Trim(Mid(strDat, 17, 8)) = "", 0, CLng(Trim(Mid(strDat, 17, 8))))
-                                dblImpTot += IIf(Trim(Mid(strDat, 25, 16)) = "", 0, CLng(Trim(Mid(strDat, 25, 16))))
-                            End If
-                        Case "50"
-10:                         bolNewLine = True
-                            byt = New Byte(3) {}
-                            intSigByte = 116
-                            bolAddDC = False
-                        Case "52"
-                            bolNewLine = False
-                            byt = New Byte(CLng(Mid(encUTF8.GetString(bDato).ToString, 111, 7).Trim.ToString) - 1) {}
-                            bolAddDC = True
-                        Case Else
-                            byt = New Byte(3) {}
-                            bolNewLine = True
-                            bolAddDC = False
-                            intSigByte = 0
-                    End Select
-                End If
-            End While
-            Fs.Close()
+                                If Trim(strRec) = "99" Then '2do ciclo
+                                    strDat = encUTF8.GetString(bDato).ToString
+                                    lngNoDocs += IIf(Trim(Mid(strDat, 17, 8)) = "", 0, CLng(Trim(Mid(strDat, 17, 8))))
+                                    dblImpTot += IIf(Trim(Mid(strDat, 25, 16)) = "", 0, CLng(Trim(Mid(strDat, 25, 16))))
+                                End If
+                            Case "50"
+10:                             bolNewLine = True
+                                byt = New Byte(3) {}
+                                intSigByte = 116
+                                bolAddDC = False
+                            Case "52"
+                                bolNewLine = False
+                                byt = New Byte(CLng(Mid(encUTF8.GetString(bDato).ToString, 111, 7).Trim.ToString) - 1) {}
+                                bolAddDC = True
+                            Case Else
+                                byt = New Byte(3) {}
+                                bolNewLine = True
+                                bolAddDC = False
+                                intSigByte = 0
+                        End Select
+                    End If
+                End While
+            Finally
+                Fs.Close()
+            End Try
         Next
     End Sub
 
@@ -1514,7 +1542,7 @@ Public Class GridConsultaC21
 
                 Dim ds = busca_moneda(dt.Tables(0).Rows(i)("MONEDAID"))
 
-                If Not ds.Tables Is Nothing Then
+                If Not ds Is Nothing AndAlso Not ds.Tables.Count = 0 AndAlso Not ds.Tables(0).Rows.Count = 0 Then
                     Moneda = ds.Tables(0).Rows(0)(1)
                 Else
                     Moneda = dt.Tables(0).Rows(i)("MONEDAID")
@@ -2027,7 +2055,9 @@ Public Class GridConsultaC21
             Button4.Enabled = True
 
         Catch ex As Exception
-
+            Picture.Image = _originalbitmap
+            ImageSigned = ""
+            MessageBox.Show("Error al leer la imagen: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

@@ -8,8 +8,9 @@ Imports System.Text
 ''' <summary>
 ''' What each test starts from: the WsCheques stand-in (and, when asked, the FTP server) on free
 ''' ports, the example's Lector file pointed at them and at a new work folder, and GridConsultaC21
-''' shown in a form with it, as the example host does. A timer answers the message boxes of the
-''' control affirmatively and keeps their texts.
+''' shown in a form with it, as the example host does. Without the FTP server its port is one where
+''' nothing answers. A timer answers the message boxes of the control affirmatively and keeps their
+''' texts.
 ''' </summary>
 Public Class Escenario
     Implements IDisposable
@@ -23,18 +24,29 @@ Public Class Escenario
     Private ReadOnly _salida As New StringBuilder()
     Private ReadOnly _procesos As New List(Of Process)
     Private WithEvents _reloj As New Timer With {.Interval = 50}
+    Private ReadOnly _relevo As New HttpListener()
 
-    Public Sub New(Optional ByVal ftp As Boolean = False, Optional ByVal claveFtp As String = "fargo")
+    ''' <param name="falla">An operation of the service that fails: the control then reaches the
+    ''' stand-in through a relay that answers that one with a server error.</param>
+    Public Sub New(Optional ByVal ftp As Boolean = False, Optional ByVal claveFtp As String = "fargo", Optional ByVal falla As String = Nothing)
         Dim lector As String = File.ReadAllText(Path.Combine(Raiz, "examples/Lector.xml")).Replace("/tmp/AutorizaCheck21/", Trabajo)
         Dim puerto As Integer = PuertoLibre()
         Inicia("mono", Path.Combine(Raiz, "stubs/WsCheques/bin/WsChequesStub.exe") & " " & puerto, "WsCheques:")
-        lector = lector.Replace("8087", puerto).Replace(">fargo<", ">" & claveFtp & "<")
-        If ftp Then
-            Directory.CreateDirectory(Trabajo & "ftp")
+        If falla IsNot Nothing Then
+            Dim servicio As String = "http://127.0.0.1:" & puerto
             puerto = PuertoLibre()
-            Inicia("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -w -p " & puerto & " -d " & Trabajo & "ftp -u wells -P fargo", "starting FTP server")
-            lector = lector.Replace("2121", puerto)
+            _relevo.Prefixes.Add("http://127.0.0.1:" & puerto & "/")
+            _relevo.Start()
+            Dim hilo As New Threading.Thread(Sub() Releva(servicio, falla)) With {.IsBackground = True}
+            hilo.Start()
         End If
+        lector = lector.Replace("8087", puerto).Replace(">fargo<", ">" & claveFtp & "<")
+        Directory.CreateDirectory(Trabajo & "ftp")
+        puerto = PuertoLibre()
+        If ftp Then
+            Inicia("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -w -p " & puerto & " -d " & Trabajo & "ftp -u wells -P fargo", "starting FTP server")
+        End If
+        lector = lector.Replace("2121", puerto)
         Directory.CreateDirectory(Trabajo & "bofa/icl")
         Directory.CreateDirectory(Trabajo & "bofa/con")
         Control.AtributoXml = lector
@@ -136,6 +148,35 @@ Public Class Escenario
         Next
     End Sub
 
+    ''' <summary>
+    ''' Passes each call on to the service and its answer back, but for the operation that fails.
+    ''' </summary>
+    Private Sub Releva(ByVal servicio As String, ByVal falla As String)
+        Do While _relevo.IsListening
+            Dim llamada As HttpListenerContext = Nothing
+            Try
+                llamada = _relevo.GetContext()
+                Dim accion As String = llamada.Request.Headers("SOAPAction")
+                Dim cuerpo As New MemoryStream()
+                llamada.Request.InputStream.CopyTo(cuerpo)
+                If accion.Contains(falla) Then
+                    llamada.Response.StatusCode = 500
+                Else
+                    Using cliente As New WebClient()
+                        cliente.Headers("SOAPAction") = accion
+                        cliente.Headers("Content-Type") = llamada.Request.ContentType
+                        Dim respuesta() As Byte = cliente.UploadData(servicio & llamada.Request.RawUrl, cuerpo.ToArray())
+                        llamada.Response.ContentType = cliente.ResponseHeaders("Content-Type")
+                        llamada.Response.OutputStream.Write(respuesta, 0, respuesta.Length)
+                    End Using
+                End If
+                llamada.Response.Close()
+            Catch ex As Exception
+                If llamada IsNot Nothing Then llamada.Response.Abort()
+            End Try
+        Loop
+    End Sub
+
     Private Sub Inicia(ByVal programa As String, ByVal argumentos As String, ByVal listo As String)
         Dim proceso As New Process()
         proceso.StartInfo = New ProcessStartInfo(programa, argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
@@ -174,6 +215,7 @@ Public Class Escenario
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _reloj.Stop()
+        If _relevo.IsListening Then _relevo.Close()
         Ventana.Dispose()
         For Each proceso As Process In _procesos
             proceso.Kill()

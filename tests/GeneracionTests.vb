@@ -45,6 +45,21 @@ Public Class GeneracionTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A file that the service fails to register is not left to be transmitted: the error shows,
+    ''' the file goes, no item is registered and the documents stay to be generated.
+    ''' </summary>
+    <Fact>
+    Public Sub UnArchivoQueNoSeRegistraSeBorraYSusDocumentosSiguenPorGenerar()
+        Using e As New Escenario(falla:="InsArchivosC21")
+            Dim carpeta As String = Autoriza(e, 0)
+            Assert.StartsWith("Error al registrar el archivo BOFA", e.Mensajes.Last())
+            Assert.Empty(Directory.GetFiles(carpeta))
+            Assert.DoesNotContain("DETALLE", e.Salida)
+            Assert.Equal(New String() {"1", "2", "4", "5"}, e.Columna("NUM"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SinDestinoOSinSeleccionNoSeGeneraNada()
         Using e As New Escenario()

@@ -42,13 +42,18 @@ Public Class TransmisionTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub UnFtpQueRechazaElAccesoMuestraSuErrorYNoRegistraNada()
-        Using e As New Escenario(ftp:=True, claveFtp:="otra")
+    ''' <summary>
+    ''' A server that refuses the login shows its reply; one that does not answer, the reason.
+    ''' </summary>
+    <Theory>
+    <InlineData(True, "530")>
+    <InlineData(False, "Unable to connect to the remote server")>
+    Public Sub UnFtpQueRechazaElAccesoONoRespondeMuestraSuErrorYNoRegistraNada(ByVal ftp As Boolean, ByVal mensaje As String)
+        Using e As New Escenario(ftp:=ftp, claveFtp:="otra")
             GeneracionTests.Autoriza(e, 1)
             e.Consulta("Por Transmitir", destino:=1)
             e.Pulsa("btnTransmitir")
-            Assert.StartsWith("530", e.Mensajes.Last())
+            Assert.StartsWith(mensaje, e.Mensajes.Last())
             Assert.Empty(Directory.GetFiles(e.Trabajo & "ftp"))
             Assert.DoesNotContain("BITACORA", e.Salida)
             e.Consulta("Por Transmitir", destino:=1)
