@@ -215,7 +215,9 @@ Public Class Escenario
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _reloj.Stop()
-        If _relevo.IsListening Then _relevo.Close()
+        ' Mono's Close leaves IsListening true, which would keep the relay looping; Stop ends it.
+        If _relevo.IsListening Then _relevo.Stop()
+        _relevo.Close()
         Ventana.Dispose()
         For Each proceso As Process In _procesos
             proceso.Kill()
