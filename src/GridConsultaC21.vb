@@ -1227,7 +1227,6 @@ Public Class GridConsultaC21
     Private Sub DesCodifica(ByVal strPath As String, ByRef lngNoDocs As Long, ByRef dblImpTot As Double, ByRef strCliID As String)
         Dim encUTF8 As System.Text.Encoding = System.Text.Encoding.UTF8
         Dim encEbcDic As System.Text.Encoding = System.Text.Encoding.GetEncoding(37)
-        Dim encASCII As System.Text.Encoding = System.Text.Encoding.ASCII
         Dim intSigByte As Integer = 0
         Dim byt(3) As Byte
         Dim bolAddDC As Boolean = False
@@ -1236,16 +1235,16 @@ Public Class GridConsultaC21
         Dim Fs As FileStream
         Dim bDato() As Byte
         Dim indice As Integer = 0
-        strPath = (strPath & IIf(Mid(Trim(strPath), Len(Trim(strPath)), 1) = "\", "", "\"))
+        strPath = strPath & IIf(Mid(Trim(strPath), Len(Trim(strPath)), 1) = "\", "", "\")
         For indice = 0 To dsResumen.Tables(0).Rows.Count - 1
             Fs = File.OpenRead(strPath & dsResumen.Tables(0).Rows(indice).Item(2))
             Try
                 While Fs.Read(byt, 0, byt.Length) > 0
                     If bolNewLine = True Then
                         If intSigByte = 0 Then
-                            byt = New Byte((80) - 1) {}
+                            byt = New Byte(79) {}
                         Else
-                            byt = New Byte((intSigByte + 1) - 1) {}
+                            byt = New Byte(intSigByte) {}
                         End If
                         bolNewLine = False
                     Else
@@ -1254,7 +1253,7 @@ Public Class GridConsultaC21
                         Else
                             bDato = byt
                         End If
-                        strRec = Mid(encUTF8.GetString(bDato).ToString, 1, 2)
+                        strRec = Mid(encUTF8.GetString(bDato), 1, 2)
                         Select Case Trim(strRec)
                             Case "01", "10", "20", "25", "70", "90", "99"
                                 byt = New Byte(3) {}
@@ -1262,23 +1261,23 @@ Public Class GridConsultaC21
                                 bolAddDC = False
                                 Dim strDat As String = ""
                                 If (Trim(strRec) = "10") And strCliID = "" Then
-                                    strDat = encUTF8.GetString(bDato).ToString
-                                    strCliID = IIf(Trim(Mid((strDat), 14, 9)) = "", 0, CLng(Trim(Mid((strDat), 14, 9))))
+                                    strDat = encUTF8.GetString(bDato)
+                                    strCliID = IIf(Trim(Mid(strDat, 14, 9)) = "", 0, CLng(Trim(Mid(strDat, 14, 9))))
                                 End If
 
                                 If Trim(strRec) = "99" Then '2do ciclo
-                                    strDat = encUTF8.GetString(bDato).ToString
+                                    strDat = encUTF8.GetString(bDato)
                                     lngNoDocs += IIf(Trim(Mid(strDat, 17, 8)) = "", 0, CLng(Trim(Mid(strDat, 17, 8))))
                                     dblImpTot += IIf(Trim(Mid(strDat, 25, 16)) = "", 0, CLng(Trim(Mid(strDat, 25, 16))))
                                 End If
                             Case "50"
-10:                             bolNewLine = True
+                                bolNewLine = True
                                 byt = New Byte(3) {}
                                 intSigByte = 116
                                 bolAddDC = False
                             Case "52"
                                 bolNewLine = False
-                                byt = New Byte(CLng(Mid(encUTF8.GetString(bDato).ToString, 111, 7).Trim.ToString) - 1) {}
+                                byt = New Byte(CLng(Mid(encUTF8.GetString(bDato), 111, 7).Trim) - 1) {}
                                 bolAddDC = True
                             Case Else
                                 byt = New Byte(3) {}
