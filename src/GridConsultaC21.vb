@@ -796,7 +796,7 @@ Public Class GridConsultaC21
         Consulta()
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles destino.Click
+    Private Sub destino_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles destino.Click
         Dim ruta As String
         Try
             DgridCW.Focus()
@@ -1106,7 +1106,7 @@ Public Class GridConsultaC21
         End If
 
 
-        BuidDataRes(_dtt)
+        BuildDataRes(_dtt)
         DgridCW.ParentRowsVisible = False
 
         If filEdoLote = 6 Then
@@ -1343,7 +1343,7 @@ Public Class GridConsultaC21
 
         Try
             bmpRet = New Bitmap(New MemoryStream(abyt))
-        Catch generatedExceptionName As Exception
+        Catch ex As Exception
             bmpRet = New Bitmap(_originalbitmap)
         End Try
 
@@ -1354,7 +1354,7 @@ Public Class GridConsultaC21
         _originalbitmap = CType(Picture.Image, Bitmap)
     End Sub
 
-    Private Sub DispalyImage(ByVal imgbytearray() As Byte)
+    Private Sub DisplayImage(ByVal imgbytearray() As Byte)
         Try
             Dim image As Bitmap = GetImage(imgbytearray)
 
@@ -1495,7 +1495,7 @@ Public Class GridConsultaC21
         dtb.Clear()
         dtb.Reset()
     End Sub
-    Private Sub BuidDataRes(ByVal dt As DataSet)
+    Private Sub BuildDataRes(ByVal dt As DataSet)
         Dim i As Integer
         Dim totalImporte As Double = 0
         Dim Moneda As String
@@ -1570,7 +1570,7 @@ Public Class GridConsultaC21
 
             Next i
 
-            ' bet table style
+            ' get table style
             Dim dt1 As DataGridTableStyle = CGrid.GetTableStyle(dtb)
 
             Dim cs1 As New CGridTextBoxStyle("NUM", 0, HorizontalAlignment.Left, True, "", String.Empty, "")
