@@ -588,13 +588,13 @@ Public Class GridConsultaC21
 
                     ve.Show()
 
-                    Dim plzsucBofa As String = ""
-                    Dim LoteBofa As String = ""
-                    Dim primer_BOFA As Boolean = False
+                    Dim plzsucWF As String = ""
+                    Dim LoteWF As String = ""
+                    Dim primer_WF As Boolean = False
                     Dim tb As DataTable = New DataTable()
                     Dim ds As DataSet = New DataSet()
 
-                    Dim contBOFA As Integer = 0 'Contador de documentos destino WELLSFARGO
+                    Dim contWF As Integer = 0 'Contador de documentos destino WELLSFARGO
 
 
                     _wCounter = 0
@@ -612,11 +612,11 @@ Public Class GridConsultaC21
                         If DgridCW(i, 13) = True Then
 
                             If UCase(DgridCW(i, 1).Trim()) = "WELLS FARGO" Then 'Generamos solo las remesas con destino WELLSFARGO
-                                LoteBofa = ""
-                                If plzsucBofa <> DgridCW(i, dtb.Columns.IndexOf("PLAZA")) Then
-                                    LoteBofa = "S"
+                                LoteWF = ""
+                                If plzsucWF <> DgridCW(i, dtb.Columns.IndexOf("PLAZA")) Then
+                                    LoteWF = "S"
                                 End If
-                                plzsucBofa = DgridCW(i, dtb.Columns.IndexOf("PLAZA"))
+                                plzsucWF = DgridCW(i, dtb.Columns.IndexOf("PLAZA"))
 
                                 Dim ContR As Long = CLng(DgridCW(i, dtb.Columns.IndexOf("NUM")))
 
@@ -624,13 +624,13 @@ Public Class GridConsultaC21
                                 'Aqui se cargan todos los registros con destino "WELLSFARGO" que vienen en el DatGrid seleccionados
                                 'Se cargan en el DataTable
 
-                                AddRowDatos(tb, DgridCW(i, dtb.Columns.IndexOf("PLAZA")), DgridCW(i, dtb.Columns.IndexOf("CCOSTO")), DgridCW(i, dtb.Columns.IndexOf("DESC")), DgridCW(i, dtb.Columns.IndexOf("LOTE")), DgridCW(i, dtb.Columns.IndexOf("FOLIO")), DgridCW(i, dtb.Columns.IndexOf("FECHAP")), DgridCW(i, dtb.Columns.IndexOf("BANDA")), DgridCW(i, dtb.Columns.IndexOf("IMPORTE")), DgridCW(i, dtb.Columns.IndexOf("MONEDA")), DgridCW(i, dtb.Columns.IndexOf("CONS")), DgridCW(i, dtb.Columns.IndexOf("C1")), DgridCW(i, dtb.Columns.IndexOf("C2")), DgridCW(i, dtb.Columns.IndexOf("C3")), DgridCW(i, dtb.Columns.IndexOf("C4")), DgridCW(i, dtb.Columns.IndexOf("SISTEMA")), DgridCW(i, dtb.Columns.IndexOf("SECUENCIA")), DgridCW(i, dtb.Columns.IndexOf("CLIENTE")), LoteBofa, ContR)
+                                AddRowDatos(tb, DgridCW(i, dtb.Columns.IndexOf("PLAZA")), DgridCW(i, dtb.Columns.IndexOf("CCOSTO")), DgridCW(i, dtb.Columns.IndexOf("DESC")), DgridCW(i, dtb.Columns.IndexOf("LOTE")), DgridCW(i, dtb.Columns.IndexOf("FOLIO")), DgridCW(i, dtb.Columns.IndexOf("FECHAP")), DgridCW(i, dtb.Columns.IndexOf("BANDA")), DgridCW(i, dtb.Columns.IndexOf("IMPORTE")), DgridCW(i, dtb.Columns.IndexOf("MONEDA")), DgridCW(i, dtb.Columns.IndexOf("CONS")), DgridCW(i, dtb.Columns.IndexOf("C1")), DgridCW(i, dtb.Columns.IndexOf("C2")), DgridCW(i, dtb.Columns.IndexOf("C3")), DgridCW(i, dtb.Columns.IndexOf("C4")), DgridCW(i, dtb.Columns.IndexOf("SISTEMA")), DgridCW(i, dtb.Columns.IndexOf("SECUENCIA")), DgridCW(i, dtb.Columns.IndexOf("CLIENTE")), LoteWF, ContR)
 
                                 _wCounter = _wCounter + 1
                                 _wSumaImp = (_wSumaImp) + (DgridCW(i, dtb.Columns.IndexOf("IMPORTE")))
 
                             End If
-                            contBOFA = contBOFA + 1
+                            contWF = contWF + 1
                         End If ' Fin del If
 
 
@@ -640,12 +640,12 @@ Public Class GridConsultaC21
                     If tb.Rows.Count > 0 Then
                         ds.Merge(tb)
                         ds.Tables(0).TableName = "DATOS"
-                        primer_BOFA = True
+                        primer_WF = True
                     End If
 
-                    If contBOFA > 0 Then
+                    If contWF > 0 Then
                         'Hacemos un llamada al Proyecto Control para genrar los archivos de Wellsfargo sin Check61
-                        If primer_BOFA AndAlso ds.Tables("DATOS").Rows.Count > 0 Then
+                        If primer_WF AndAlso ds.Tables("DATOS").Rows.Count > 0 Then
                             ou.GeneraWCVIA_WithNo61(cPathW, ds, dsResumen, dsDetalle)
                         End If
                     Else
@@ -655,7 +655,7 @@ Public Class GridConsultaC21
 
                     'Aqui realizamos la carga de los archivos de WF
                     ve.Close()
-                    If primer_BOFA Then
+                    If primer_WF Then
 
                         vv.Show()
 
@@ -841,13 +841,13 @@ Public Class GridConsultaC21
 
     Private Sub btnBofa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBofa.Click
         If MessageBox.Show("Si continua con el proceso los documentos mostrados cambiarán su destino a: BOfA." & vbCrLf & "¿Desea continuar?", "Alerta", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button3) = DialogResult.OK Then
-            UpdateTest(1)
+            UpdateDestinos(1)
         End If
     End Sub
 
     Private Sub btnWachovia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWachovia.Click
         If MessageBox.Show("Si continua con el proceso los documentos mostrados cambiarán su destino a: Wells Fargo." & vbCrLf & "¿Desea continuar?", "Alerta", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button3) = DialogResult.OK Then
-            UpdateTest(2)
+            UpdateDestinos(2)
         End If
     End Sub
 
@@ -1576,12 +1576,12 @@ Public Class GridConsultaC21
             Dim cs1 As New CGridTextBoxStyle("NUM", 0, HorizontalAlignment.Left, True, "", String.Empty, "")
             CGrid.AddColumn(dt1, cs1)
 
-            Dim moneyone(2) As String
-            moneyone(0) = "BOFA"
-            moneyone(1) = "WELLS FARGO"
-            moneyone(2) = "OTRO"
+            Dim destinos(2) As String
+            destinos(0) = "BOFA"
+            destinos(1) = "WELLS FARGO"
+            destinos(2) = "OTRO"
 
-            cs5 = New CGridComboBoxStyle("DESTINO", 50, HorizontalAlignment.Left, "Destino", Destino, moneyone, ComboBoxStyle.Simple)
+            cs5 = New CGridComboBoxStyle("DESTINO", 50, HorizontalAlignment.Left, "Destino", Destino, destinos, ComboBoxStyle.Simple)
             CGrid.AddColumn(dt1, cs5)
 
             Dim cs2 As New CGridTextBoxStyle("IMPORTE", 90, HorizontalAlignment.Right, True, "Importe        ", String.Empty, "")
@@ -1732,7 +1732,7 @@ Public Class GridConsultaC21
 
     End Sub
 
-    Private Sub UpdateTest(ByVal _destino As Integer)
+    Private Sub UpdateDestinos(ByVal _destino As Integer)
 
         For i As Integer = 0 To dtb.Rows.Count - 1
 
