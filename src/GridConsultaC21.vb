@@ -339,7 +339,7 @@ Public Class GridConsultaC21
 
     Private Sub GridConsultaC21_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        inttare = 3
+        inttare = tipoloteEnum.Remesas
         Try
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
         Catch ex As Exception
@@ -1992,7 +1992,7 @@ Public Class GridConsultaC21
                     If (_indeximages = DgridCW.CurrentCell.RowNumber) And _indeximages > 0 Then
 
                         DgridCW.CurrentRowIndex = _indeximages - 1
-                        If inttare = 3 Or inttare = 4 Then
+                        If inttare = tipoloteEnum.Remesas Or inttare = tipoloteEnum.RechazosRemesas Then
 
                             Dim imagePath As String = "\Remesa\" & Lote & "\"
                             ImageSigned = imagePath & _strdefaultnameRangerImage & Format(CInt(Lote), "000000000000") & CInt(DgridCW(DgridCW.CurrentCell.RowNumber, dtb.Columns.IndexOf("CONS"))) & "A" & ".Tif" & ".fir" & ".cif"
@@ -2005,7 +2005,7 @@ Public Class GridConsultaC21
                     Else
                         If DgridCW.CurrentCell.RowNumber < 0 Then
                             If dtb.Rows.Count > 1 Then
-                                If inttare = 3 Or inttare = 4 Then
+                                If inttare = tipoloteEnum.Remesas Or inttare = tipoloteEnum.RechazosRemesas Then
                                     ImageSigned = PathImage & "\C21\" & Lote & "\" & _strdefaultnameRangerImage & Format(CInt(Lote), "000000000000") & DgridCW(DgridCW.CurrentCell.RowNumber, dtb.Columns.IndexOf("CONS")) & "A" & ".Tif" & ".fir" & ".cif"
                                 Else
                                     'se deja igual que remesas pero cambiando la variable de sucursal por lote
@@ -2026,7 +2026,7 @@ Public Class GridConsultaC21
 
                             Dim lrpathImage, lrURLImage As String
                             Dim lngCons As Long = DgridCW(DgridCW.CurrentCell.RowNumber, dtb.Columns.IndexOf("NUM"))
-                            If inttare = 3 Or inttare = 4 Then ' para Rechazos de Remesa
+                            If inttare = tipoloteEnum.Remesas Or inttare = tipoloteEnum.RechazosRemesas Then ' para Rechazos de Remesa
                                 lrpathImage = "\Remesa\" & CStr(Lote).PadLeft(10, "0"c) & "\" & String.Format("{0:D20}", lngCons) & "A" 'Dec-23
                                 lrURLImage = GetImagePath(lrpathImage)
                                 ImageSigned = lrURLImage
