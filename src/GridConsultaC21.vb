@@ -469,7 +469,7 @@ Public Class GridConsultaC21
                                 AddRowDatos(tb, DgridCW(i, dtb.Columns.IndexOf("PLAZA")), DgridCW(i, dtb.Columns.IndexOf("CCOSTO")), DgridCW(i, dtb.Columns.IndexOf("DESC")), DgridCW(i, dtb.Columns.IndexOf("LOTE")), DgridCW(i, dtb.Columns.IndexOf("FOLIO")), DgridCW(i, dtb.Columns.IndexOf("FECHAP")), DgridCW(i, dtb.Columns.IndexOf("BANDA")), DgridCW(i, dtb.Columns.IndexOf("IMPORTE")), DgridCW(i, dtb.Columns.IndexOf("MONEDA")), DgridCW(i, dtb.Columns.IndexOf("CONS")), DgridCW(i, dtb.Columns.IndexOf("C1")), DgridCW(i, dtb.Columns.IndexOf("C2")), DgridCW(i, dtb.Columns.IndexOf("C3")), DgridCW(i, dtb.Columns.IndexOf("C4")), DgridCW(i, dtb.Columns.IndexOf("SISTEMA")), DgridCW(i, dtb.Columns.IndexOf("SECUENCIA")), DgridCW(i, dtb.Columns.IndexOf("CLIENTE")), LoteBofa, ContR)
 
                                 _bCounter = _bCounter + 1
-                                _bSumaImp = (_bSumaImp) + (DgridCW(i, dtb.Columns.IndexOf("IMPORTE")))
+                                _bSumaImp = _bSumaImp + DgridCW(i, dtb.Columns.IndexOf("IMPORTE"))
 
                             End If
                             contBOFA = contBOFA + 1
@@ -514,8 +514,8 @@ Public Class GridConsultaC21
                             'Una suma entera no lleva punto: con el punto añadido se compara completa
                             Dim dec As Integer = (_bSumaImp.ToString & ".").IndexOf(".")
                             Dim dec1 As Integer = (sumimp.ToString & ".").IndexOf(".")
-                            Dim NumInt As Double = Mid((_bSumaImp.ToString), 1, (dec + 3))
-                            Dim NumInt1 As Double = Mid(sumimp.ToString, 1, (dec1 + 3))
+                            Dim NumInt As Double = Mid(_bSumaImp.ToString, 1, dec + 3)
+                            Dim NumInt1 As Double = Mid(sumimp.ToString, 1, dec1 + 3)
                             Dim numimp As Int64 = _bCounter - ContRows
                             Dim ximp As Double = NumInt - NumInt1
 
@@ -541,7 +541,7 @@ Public Class GridConsultaC21
                                     dsDetalle.Tables(0).DefaultView.RowFilter = ""
                                     dsDetalle.Tables(0).DefaultView.RowFilter = "REGID = " & dsResumen.Tables(0).Rows(cont2).Item(0)
 
-                                    For cont = 0 To (dsDetalle.Tables(0).DefaultView.Count) - 1
+                                    For cont = 0 To dsDetalle.Tables(0).DefaultView.Count - 1
                                         Call InsertaDetalleArchivosC21(Rg, dsDetalle.Tables(0).DefaultView.Item(cont).Item(2), dsDetalle.Tables(0).DefaultView.Item(cont).Item(3), dsDetalle.Tables(0).DefaultView.Item(cont).Item(4), dsDetalle.Tables(0).DefaultView.Item(cont).Item(5), dsDetalle.Tables(0).DefaultView.Item(cont).Item(6))
                                         Detall = Mid(dsDetalle.Tables(0).DefaultView.Item(cont).Item(2), 1, 7)
                                         ActualizaEdoDeLote(Detall)
@@ -552,18 +552,16 @@ Public Class GridConsultaC21
                                 If Registrados Then MessageBox.Show("La generación ha terminado con exito. Identificación de Symevex: " & nDoc, "Información", MessageBoxButtons.OK)
                             Else
                                 Dim ruta As String = cPath & IIf(UCase(Mid(Trim(cPath), Len(Trim(cPath)), 1)) = "\", "", "\") & "BOFA" & Format(Fecha_p, "yyyyMMdd") & "\"
-                                Dim Pthava As String = ruta
-                                Dim Pthava2 As String = ruta
                                 Dim dicnomb As System.IO.DirectoryInfo
                                 dicnomb = New System.IO.DirectoryInfo(ruta)
                                 Dim x As Integer
                                 For x = 0 To dsResumen.Tables(0).Rows.Count - 1
                                     For Each NumSecu As System.IO.FileInfo In dicnomb.GetFiles(dsResumen.Tables(0).Rows(x).Item(2))
-                                        If System.IO.File.Exists(Pthava2 & Mid(NumSecu.Name, 1, Len(NumSecu.Name) - 8) & ".c") Then
-                                            System.IO.File.Delete(Pthava2 & Mid(NumSecu.Name, 1, Len(NumSecu.Name) - 8) & ".c")
+                                        If System.IO.File.Exists(ruta & Mid(NumSecu.Name, 1, Len(NumSecu.Name) - 8) & ".c") Then
+                                            System.IO.File.Delete(ruta & Mid(NumSecu.Name, 1, Len(NumSecu.Name) - 8) & ".c")
                                         End If
-                                        If System.IO.File.Exists(Pthava & NumSecu.Name) Then
-                                            System.IO.File.Delete(Pthava & NumSecu.Name)
+                                        If System.IO.File.Exists(ruta & NumSecu.Name) Then
+                                            System.IO.File.Delete(ruta & NumSecu.Name)
                                         End If
                                     Next
                                 Next
@@ -627,7 +625,7 @@ Public Class GridConsultaC21
                                 AddRowDatos(tb, DgridCW(i, dtb.Columns.IndexOf("PLAZA")), DgridCW(i, dtb.Columns.IndexOf("CCOSTO")), DgridCW(i, dtb.Columns.IndexOf("DESC")), DgridCW(i, dtb.Columns.IndexOf("LOTE")), DgridCW(i, dtb.Columns.IndexOf("FOLIO")), DgridCW(i, dtb.Columns.IndexOf("FECHAP")), DgridCW(i, dtb.Columns.IndexOf("BANDA")), DgridCW(i, dtb.Columns.IndexOf("IMPORTE")), DgridCW(i, dtb.Columns.IndexOf("MONEDA")), DgridCW(i, dtb.Columns.IndexOf("CONS")), DgridCW(i, dtb.Columns.IndexOf("C1")), DgridCW(i, dtb.Columns.IndexOf("C2")), DgridCW(i, dtb.Columns.IndexOf("C3")), DgridCW(i, dtb.Columns.IndexOf("C4")), DgridCW(i, dtb.Columns.IndexOf("SISTEMA")), DgridCW(i, dtb.Columns.IndexOf("SECUENCIA")), DgridCW(i, dtb.Columns.IndexOf("CLIENTE")), LoteWF, ContR)
 
                                 _wCounter = _wCounter + 1
-                                _wSumaImp = (_wSumaImp) + (DgridCW(i, dtb.Columns.IndexOf("IMPORTE")))
+                                _wSumaImp = _wSumaImp + DgridCW(i, dtb.Columns.IndexOf("IMPORTE"))
 
                             End If
                             contWF = contWF + 1
@@ -672,8 +670,8 @@ Public Class GridConsultaC21
                             'Una suma entera no lleva punto: con el punto añadido se compara completa
                             Dim dec As Integer = (_wSumaImp.ToString & ".").IndexOf(".")
                             Dim dec1 As Integer = (sumimp.ToString & ".").IndexOf(".")
-                            Dim NumInt As Double = Mid((_wSumaImp.ToString), 1, (dec + 3))
-                            Dim NumInt1 As Double = Mid(sumimp.ToString, 1, (dec1 + 3))
+                            Dim NumInt As Double = Mid(_wSumaImp.ToString, 1, dec + 3)
+                            Dim NumInt1 As Double = Mid(sumimp.ToString, 1, dec1 + 3)
                             Dim numimp As Int64 = _wCounter - ContRows
                             Dim ximp As Double = NumInt - NumInt1
 
@@ -699,7 +697,7 @@ Public Class GridConsultaC21
                                     dsDetalle.Tables(0).DefaultView.RowFilter = ""
                                     dsDetalle.Tables(0).DefaultView.RowFilter = "REGID = " & dsResumen.Tables(0).Rows(cont2).Item(0)
 
-                                    For cont = 0 To (dsDetalle.Tables(0).DefaultView.Count) - 1
+                                    For cont = 0 To dsDetalle.Tables(0).DefaultView.Count - 1
                                         Call InsertaDetalleArchivosC21(Rg, dsDetalle.Tables(0).DefaultView.Item(cont).Item(2), dsDetalle.Tables(0).DefaultView.Item(cont).Item(3), dsDetalle.Tables(0).DefaultView.Item(cont).Item(4), dsDetalle.Tables(0).DefaultView.Item(cont).Item(5), dsDetalle.Tables(0).DefaultView.Item(cont).Item(6))
                                         Detall = Mid(dsDetalle.Tables(0).DefaultView.Item(cont).Item(2), 1, 7)
                                         ActualizaEdoDeLote(Detall)
@@ -712,18 +710,16 @@ Public Class GridConsultaC21
                             Else
                                 MsgBox("Las cifras no coinciden, genere nuevamente los archivos")
                                 Dim ruta As String = cPathW & IIf(UCase(Mid(Trim(cPathW), Len(Trim(cPathW)), 1)) = "\", "", "\") & "WELLSFARGO" & Format(Fecha_p, "yyyyMMdd") & "\"
-                                Dim Pthava As String = ruta
-                                Dim Pthava2 As String = ruta
                                 Dim dicnomb As System.IO.DirectoryInfo
                                 dicnomb = New System.IO.DirectoryInfo(ruta)
                                 Dim x As Integer
                                 For x = 0 To dsResumen.Tables(0).Rows.Count - 1
                                     For Each NumSecu As System.IO.FileInfo In dicnomb.GetFiles(dsResumen.Tables(0).Rows(x).Item(2))
-                                        If System.IO.File.Exists(Pthava2 & Mid(NumSecu.Name, 1, Len(NumSecu.Name) - 8) & ".c") Then
-                                            System.IO.File.Delete(Pthava2 & Mid(NumSecu.Name, 1, Len(NumSecu.Name) - 8) & ".c")
+                                        If System.IO.File.Exists(ruta & Mid(NumSecu.Name, 1, Len(NumSecu.Name) - 8) & ".c") Then
+                                            System.IO.File.Delete(ruta & Mid(NumSecu.Name, 1, Len(NumSecu.Name) - 8) & ".c")
                                         End If
-                                        If System.IO.File.Exists(Pthava & NumSecu.Name) Then
-                                            System.IO.File.Delete(Pthava & NumSecu.Name)
+                                        If System.IO.File.Exists(ruta & NumSecu.Name) Then
+                                            System.IO.File.Delete(ruta & NumSecu.Name)
                                         End If
                                     Next
                                 Next
@@ -896,8 +892,8 @@ Public Class GridConsultaC21
                 minuto = Now.Minute.ToString
                 segundo = Now.Second.ToString
 
-                Genera_reporte(ruta & "CSVcliente" & rcount & CDate(Now.Date.ToShortDateString).Year & Format(CDate(Now.Date.ToShortDateString).Month, "00") & Format(CDate(Now.Date.ToShortDateString).Day, "00") & minuto & segundo & ".csv")
-                RunExe(ruta & "CSVcliente" & rcount & CDate(Now.Date.ToShortDateString).Year & Format(CDate(Now.Date.ToShortDateString).Month, "00") & Format(CDate(Now.Date.ToShortDateString).Day, "00") & minuto & segundo & ".csv", "")
+                Genera_reporte(ruta & "CSVcliente" & rcount & Now.Year & Format(Now.Month, "00") & Format(Now.Day, "00") & minuto & segundo & ".csv")
+                RunExe(ruta & "CSVcliente" & rcount & Now.Year & Format(Now.Month, "00") & Format(Now.Day, "00") & minuto & segundo & ".csv", "")
                 rcount += 1
             Else
                 MessageBox.Show("Para generar el reporte debe seleccionar el destino", "Aviso", MessageBoxButtons.OK)
@@ -1369,11 +1365,10 @@ Public Class GridConsultaC21
         If ImageSigned <> "" Then
 
             Dim CurrentImagePath As String = ImageSigned
-            Dim ImageFullName As String = CurrentImagePath
             Try
                 If CurrentImagePath <> "" Then
 
-                    Dim img As Bitmap = GetImage(ReadFile(ImageFullName))
+                    Dim img As Bitmap = GetImage(ReadFile(CurrentImagePath))
                     Picture.Image = img
                 End If
             Catch ex As Exception
@@ -1971,7 +1966,6 @@ Public Class GridConsultaC21
 
             If dtb.Rows.Count = DgridCW.CurrentCell.RowNumber Then
                 DgridCW.ReadOnly = False
-                DgridCW.ReadOnly = False
                 Exit Sub
             End If
 
@@ -2024,16 +2018,14 @@ Public Class GridConsultaC21
                             getKeys()
                             Lote = DgridCW(DgridCW.CurrentCell.RowNumber, dtb.Columns.IndexOf("LOTE"))
 
-                            Dim lrpathImage, lrURLImage As String
+                            Dim lrpathImage As String
                             Dim lngCons As Long = DgridCW(DgridCW.CurrentCell.RowNumber, dtb.Columns.IndexOf("NUM"))
                             If inttare = tipoloteEnum.Remesas Or inttare = tipoloteEnum.RechazosRemesas Then ' para Rechazos de Remesa
                                 lrpathImage = "\Remesa\" & CStr(Lote).PadLeft(10, "0"c) & "\" & String.Format("{0:D20}", lngCons) & "A" 'Dec-23
-                                lrURLImage = GetImagePath(lrpathImage)
-                                ImageSigned = lrURLImage
+                                ImageSigned = GetImagePath(lrpathImage)
                             Else
                                 lrpathImage = "\" & PlzSuc & "\" & Format(CInt(Lote), "0000000000") & "\" & PlzSuc & Format(CInt(Lote), "0000000000") & Format(CInt(DgridCW(DgridCW.CurrentCell.RowNumber, dtb.Columns.IndexOf("CONS"))), "00000") & "A" & ".Tif" & ".fir" 'Dec-23
-                                lrURLImage = GetImagePath(lrpathImage)
-                                ImageSigned = lrURLImage
+                                ImageSigned = GetImagePath(lrpathImage)
                             End If
 
 
@@ -2275,9 +2267,7 @@ Public Class GridConsultaC21
     Public Property Fecha_p() As Date
         Get
             If _fecha_p = Nothing Then
-                Dim dt_a As Date = Date.Now
-                dt_a = dt_a.ToShortDateString
-                Return CDate(dt_a.ToString)
+                Return Date.Today
             Else
                 Return CDate(_fecha_p)
             End If
