@@ -108,7 +108,7 @@ Public Class FTPWachovia
     ''' The work happens in Load, so PathFiles and TipoLoteW must be set before the form is shown.
     ''' </summary>
     Public Sub New(ByRef proxy As WsCheques.WsCheques, ByRef ticket As WsCheques.IDTicket, ByRef proyectoId As Integer)
-        MyBase.new()
+        MyBase.New()
         InitializeComponent()
         Me.proxy = proxy
         Me.ticket = ticket
@@ -146,7 +146,7 @@ Public Class FTPWachovia
 
             ' Dropping the last 8 characters removes ".payload", so "batch.payload" pairs with
             ' "batch.CTRL".
-            Dim NomFile2 As String = Mid(fi.Name, 1, Len(fi.Name) - 8) & ".CTRL"
+            Dim NombreArchivoCtrl As String = Mid(fi.Name, 1, Len(fi.Name) - 8) & ".CTRL"
             If Directory.Exists(PathDestRemesas) = False Then
                 Directory.CreateDirectory(PathDestRemesas)
             End If
@@ -157,9 +157,6 @@ Public Class FTPWachovia
             ' The control file must sit beside its payload. If it is missing, the copy throws and
             ' the remaining payloads are not processed.
             File.Copy(pPathFiles & IIf(Mid(Trim(pPathFiles), Len(Trim(pPathFiles)), 1) = "\", "", "\") & Mid(fi.Name, 1, Len(fi.Name) - 8) & ".CTRL", PathDestRemesas & IIf(Mid(Trim(PathDestRemesas), Len(Trim(PathDestRemesas)), 1) = "\", "", "\") & Mid(fi.Name, 1, Len(fi.Name) - 8) & ".CTRL", True)
-
-            Dim NomICL As String = fi.Name
-            Dim NombreArchivoCtrl As String = Mid(fi.Name, 1, Len(fi.Name) - 8) & ".CTRL"
 
             ' The log and status update run only after both copies and both uploads have succeeded.
             If UploadFile(fi.FullName) AndAlso UploadFile(Path.Combine(fi.DirectoryName, NombreArchivoCtrl)) Then
@@ -175,7 +172,7 @@ Public Class FTPWachovia
         Try
             Dim ftpServer As String = ""
             If (pFtpPort IsNot Nothing AndAlso pFtpPort.Trim.Length > 0) Then
-                If Not (InStrRev(FtpServerIP, "/") <> Len(FtpServerIP)) Then FtpServerIP = Mid(FtpServerIP, 1, Len(FtpServerIP) - 1)
+                If InStrRev(FtpServerIP, "/") = Len(FtpServerIP) Then FtpServerIP = Mid(FtpServerIP, 1, Len(FtpServerIP) - 1)
                 ftpServer = FtpServerIP & ":" & pFtpPort
             Else
                 ftpServer = FtpServerIP
@@ -204,7 +201,7 @@ Public Class FTPWachovia
             Dim ftpServer As String = ""
             Dim fi As New FileInfo(filePath)
             If (pFtpPort IsNot Nothing AndAlso pFtpPort.Trim.Length > 0) Then
-                If Not (InStrRev(FtpServerIP, "/") <> Len(FtpServerIP)) Then FtpServerIP = Mid(FtpServerIP, 1, Len(FtpServerIP) - 1)
+                If InStrRev(FtpServerIP, "/") = Len(FtpServerIP) Then FtpServerIP = Mid(FtpServerIP, 1, Len(FtpServerIP) - 1)
                 ftpServer = FtpServerIP & ":" & pFtpPort & "/" & fi.Name
             Else
                 ftpServer = FtpServerIP & "/" & fi.Name
@@ -237,7 +234,7 @@ Public Class FTPWachovia
                         cont = fs.Read(buff, 0, buffLength)
                         totalBytes += cont
                         If (cont <= 0) Then totalBytes = fs.Length
-                        pProgress = CLng(CType(totalBytes * 100, Double) / CType(fs.Length, Double))
+                        pProgress = CLng(totalBytes * 100 / fs.Length)
                     End While
 
                     ' Closing the request stream completes the upload.

@@ -95,15 +95,13 @@ Public Class FTransmite
             Dim PathDestRemesas2 As String = ""
             PathDestRemesas2 = PathICL & IIf(Mid(Trim(PathICL), Len(Trim(PathICL)), 1) = "\", "", "\") & "BackUp_" & PathBkp
 
-            ' This uses the same 8-character cut as above, so "batch.payload" pairs with
-            ' "batch.c".
-            Dim NomFile2 As String = Mid(fi.Name, 1, Len(fi.Name) - 8) & ".c"
             If Directory.Exists(PathDestRemesas2) = False Then
                 Directory.CreateDirectory(PathDestRemesas2)
             End If
 
             ' The backups are taken before the move, so copies stay under PathICL after the
-            ' originals leave it.
+            ' originals leave it. Dropping the last 8 characters removes ".payload", so
+            ' "batch.payload" pairs with "batch.c".
             fi.CopyTo(PathDestRemesas2 & IIf(Mid(Trim(PathDestRemesas2), Len(Trim(PathDestRemesas2)), 1) = "\", "", "\") & fi.Name, True)
             File.Copy(PathICL & IIf(Mid(Trim(PathICL), Len(Trim(PathICL)), 1) = "\", "", "\") & Mid(fi.Name, 1, Len(fi.Name) - 8) & ".c", PathDestRemesas2 & IIf(Mid(Trim(PathDestRemesas2), Len(Trim(PathDestRemesas2)), 1) = "\", "", "\") & Mid(fi.Name, 1, Len(fi.Name) - 8) & ".c", True)
 
