@@ -1047,7 +1047,6 @@ Public Class GridConsultaC21
 
     Private Sub VistaCheck21(ByVal Fdesde As Date, ByVal Fhasta As Date, ByVal sucursal As String, ByVal sistema As String, ByVal Filtro As String)
 
-        Dim dt As New DataSet()
         TipoLote = tipoloteEnum.Remesas
 
         If sucursal.Trim.ToUpper = "TODAS" Then
